@@ -16,13 +16,16 @@ done
 set +e
 
 export MONO_IOMAP=all LD_LIBRARY_PATH="$PWD/$LAUNCHER${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
-XUNIT="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
-# The tests rewrite the launcher's and the converter's registry keys: they get a home of their own.
-TEST_HOME="$(mktemp -d)"
+export XUNIT="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
+ALL_TESTS="001_Project/tests/bin/Debug/net48/LauncherTests.dll 002_Project/tests/bin/Debug/net48/ConverterTests.dll"
+# One virtual display for all of them. The tests rewrite the launcher's and the converter's
+# registry keys: they get a home of their own.
+HOME="$(mktemp -d)" xvfb-run -a bash -c \
+    'for TESTS in "$@"; do rm -f "$TESTS.xml"; mono "$XUNIT" "$TESTS" -noappdomain -xml "$TESTS.xml"; done' -- $ALL_TESTS
+
 PASSED=0
 FAILED=0
-for TESTS in 001_Project/tests/bin/Debug/net48/LauncherTests.dll 002_Project/tests/bin/Debug/net48/ConverterTests.dll; do
-    HOME="$TEST_HOME" xvfb-run -a mono "$XUNIT" "$TESTS" -noappdomain -xml "$TESTS.xml"
+for TESTS in $ALL_TESTS; do
     if [ -f "$TESTS.xml" ]; then
         PASSED=$((PASSED + $(grep -o 'passed="[0-9]*"' "$TESTS.xml" | head -1 | tr -dc 0-9)))
         FAILED=$((FAILED + $(grep -o 'failed="[0-9]*"' "$TESTS.xml" | head -1 | tr -dc 0-9)))
