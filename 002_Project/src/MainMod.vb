@@ -152,7 +152,7 @@ Module MainMod
         xnodelist = xdoc.GetElementsByTagName("LengthUnit")
         If xnodelist.Count > 0 Then
             xelem = xnodelist(0)
-            UnitLen = CInt(Val(xelem.FirstChild.Value))
+            UnitLen = CInt(Val(xelem.InnerText))
         End If
 
         '///////////////////////////////////////////////////////////////////////
@@ -160,7 +160,7 @@ Module MainMod
         xnodelist = xdoc.GetElementsByTagName("ForceUnit")
         If xnodelist.Count > 0 Then
             xelem = xnodelist(0)
-            UnitForce = CInt(Val(xelem.FirstChild.Value))
+            UnitForce = CInt(Val(xelem.InnerText))
         End If
 
         '///////////////////////////////////////////////////////////////////////
@@ -168,9 +168,12 @@ Module MainMod
         xnodelist = xdoc.GetElementsByTagName("LoadCaseCount")
         If xnodelist.Count > 0 Then
             xelem = xnodelist(0)
-            ' This bounds the load-case loops and ID checks. LoadBuf has rows only up to
-            ' MAX_LOAD_CASE.
-            nLoadCaseCount = CInt(Val(xelem.FirstChild.Value))
+            ' This bounds the load-case loops and ID checks. LoadBuf has rows up to
+            ' MAX_LOAD_CASE, and more when more load cases are declared.
+            nLoadCaseCount = CInt(Val(xelem.InnerText))
+            If nLoadCaseCount > MAX_LOAD_CASE Then
+                ReDim LoadBuf(nLoadCaseCount, MAX_LOAD_BUF)
+            End If
         End If
 
         ' The header is length unit, force unit and load case count. A missing element gives 0.
@@ -180,7 +183,7 @@ Module MainMod
         xroot = xdoc.DocumentElement
         ' Nodes go to the first file and members to the second, in document order. Other elements
         ' are ignored.
-        For Each xelem In xroot.ChildNodes
+        For Each xelem In xroot.SelectNodes("*")
             If xelem.Name = "Node" Then
                 PutNodeInfo(xelem, fs1)
                 nNode += 1
@@ -217,7 +220,7 @@ Module MainMod
         Next i
         ' LoadBuf is shared module state, so it is cleared for every node. Otherwise loads from
         ' the previous node or member would be written again.
-        For i = 0 To MAX_LOAD_CASE
+        For i = 0 To UBound(LoadBuf, 1)
             For j = 0 To MAX_LOAD_BUF
                 LoadBuf(i, j) = 0
             Next
@@ -228,7 +231,7 @@ Module MainMod
             Value(17) = NodeElem.GetAttribute("Status")
         End If
 
-        For Each xelem In NodeElem.ChildNodes
+        For Each xelem In NodeElem.SelectNodes("*")
             If xelem.Name = "LoadCase" Then
                 GetNodeLoad(xelem)
             Else
@@ -327,7 +330,7 @@ Module MainMod
             Exit Sub
         End If
 
-        For Each xelem In NodeLoadElem.ChildNodes
+        For Each xelem In NodeLoadElem.SelectNodes("*")
             SubType = -1
             Select Case xelem.Name
                 Case "FX"
@@ -368,7 +371,7 @@ Module MainMod
         For i = 0 To 29
             Value(i) = "0"
         Next i
-        For i = 0 To MAX_LOAD_CASE
+        For i = 0 To UBound(LoadBuf, 1)
             For j = 0 To MAX_LOAD_BUF
                 LoadBuf(i, j) = 0
             Next
@@ -379,7 +382,7 @@ Module MainMod
             Value(0) = MembElem.GetAttribute("Status")
         End If
 
-        For Each xelem In MembElem.ChildNodes
+        For Each xelem In MembElem.SelectNodes("*")
             If xelem.Name = "LoadCase" Then
                 GetMembLoad(xelem)
             Else
@@ -497,7 +500,7 @@ Module MainMod
             Exit Sub
         End If
 
-        For Each xelem In MembLoadElem.ChildNodes
+        For Each xelem In MembLoadElem.SelectNodes("*")
             SubType = -1
             Select Case xelem.Name
                 Case "iCy"
