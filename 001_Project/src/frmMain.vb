@@ -905,7 +905,8 @@ Public Class frmMain
         Dim nFile As Integer
         nFile = ListViewEx.Items(nIndex).ImageIndex + 1
 
-        ' Folders are refused here. Every other type is renamed with its own extension added back.
+        ' Folders are refused here. Every other type is renamed with its own extension added back,
+        ' ".zip" for an archive.
         If nFile = FOLDER_INDEX Then
             ShowWarning("フォルダの名前を変更することはできません")
             ListViewEx.SelectedItems.Clear()
@@ -916,7 +917,7 @@ Public Class frmMain
         Dim strPath As String
         strPath = strExDir & PATH_CHAR _
          & ListViewEx.Items(nIndex).SubItems(1).Text _
-         & "." & EXT_NAME(nFile)
+         & "." & If(nFile = ZIP_INDEX, EXT_ZIP, EXT_NAME(nFile))
 
         Dim InpNameDlg As New InpNameDlg
         With InpNameDlg
@@ -928,7 +929,7 @@ Public Class frmMain
                 Dim strNewPath As String
                 Dim strNewName As Object
                 strNewName = .m_Name
-                strExe = "." & EXT_NAME(nFile)
+                strExe = "." & If(nFile = ZIP_INDEX, EXT_ZIP, EXT_NAME(nFile))
                 If QueryZip() = False Then
                     strNewPath = CType(strExDir & PATH_CHAR & strNewName & strExe, String)
 

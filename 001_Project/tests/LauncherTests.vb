@@ -293,6 +293,11 @@ Public Class LauncherTests
         Click(m_Form.LinkRename)
         Assert.True(File.Exists(Path.Combine(m_Data, "a2.fst")))
         Assert.Equal(New String() {"a2", "b", "c", "arc", "sub"}, Names())
+        SelectItems("arc")
+        AnswerName("arc2")
+        Click(m_Form.LinkRename)
+        Assert.True(File.Exists(Path.Combine(m_Data, "arc2.zip")))
+        Assert.Equal(New String() {"a2", "b", "c", "arc2", "sub"}, Names())
 
         AnswerName("new")
         Click(m_Form.LinkMakeDir)
