@@ -51,7 +51,7 @@ Public Class frmMain
     Private strProgramPath As String
     Private strUserPath As String
     Private strMyDoc As String
-    Private strExDir As String
+    Private strExDir As String = ""
     Private strDefaultExDir As String
 
     ''' <summary>

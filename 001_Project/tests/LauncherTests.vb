@@ -345,6 +345,7 @@ Public Class LauncherTests
     <Fact>
     Public Sub HarmlessMistakesAreWarned()
         Start()
+        Click(m_Form.LinkDelete)
         Click(m_Form.LinkMakeDir)
         AnswerFolder(m_Data)
         Click(m_Form.LinkNewFolder)
@@ -362,7 +363,7 @@ Public Class LauncherTests
         AnswerFolder(m_Data)
         Click(m_Form.LinkMove)
 
-        Assert.Equal(New String() {"現在のフォルダが指定されていません", "項目を選択してください",
+        Assert.Equal(New String() {"項目を選択してください", "現在のフォルダが指定されていません", "項目を選択してください",
             "項目を一つだけ選択してください", "フォルダの名前を変更することはできません",
             "同名のフォルダがすでに存在します", "コピー先とコピー元が同じになっています",
             "移動先と移動元が同じになっています"}, m_Messages)
