@@ -1344,7 +1344,11 @@ Public Class frmMain
             Dim Zip As New C1ZipFile
 
             Try
-                Zip.Open(aFile)
+                If IO.File.Exists(aFile) Then
+                    Zip.Open(aFile)
+                Else
+                    Zip.Create(aFile)
+                End If
             Catch
                 MsgBox("無効な ZIP ファイルです", _
                     MsgBoxStyle.Critical, "エラー")

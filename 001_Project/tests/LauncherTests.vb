@@ -265,7 +265,6 @@ Public Class LauncherTests
     <Fact>
     Public Sub SelectedFilesAreStoredIntoAnArchiveFromAFolderAndFromAnArchive()
         Dim strZip As String = Path.Combine(m_Out, "new.zip")
-        Dim strZip2 As String = Path.Combine(m_Out, "new2.zip")
         SetStart("DefFolder", m_Data)
         Start()
 
@@ -277,10 +276,11 @@ Public Class LauncherTests
         SelectItems("arc")
         Click(m_Form.LinkRun)
         SelectItems("x")
-        AnswerSaveFile(strZip2)
+        AnswerSaveFile(strZip)
         Click(m_Form.LinkCompress)
-        Assert.Equal(New String() {"x.fst"}, Entries(strZip2))
-        Assert.Equal("x.fst", New StreamReader(ZipFile.OpenRead(strZip2).GetEntry("x.fst").Open()).ReadToEnd())
+        Assert.Equal(New String() {"a.fst", "b.fs3", "x.fst"}, Entries(strZip))
+        Assert.Equal("x.fst", New StreamReader(ZipFile.OpenRead(strZip).GetEntry("x.fst").Open()).ReadToEnd())
+        Assert.Empty(m_Messages)
     End Sub
 
     <Fact>

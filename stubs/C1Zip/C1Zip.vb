@@ -8,14 +8,16 @@ Namespace C1.C1Zip
         Private m_Entries As C1ZipEntryCollection
 
         ''' <summary>
-        ''' Opens an archive. A path that does not exist yet starts an empty archive there, and a
-        ''' file that is not a zip throws.
+        ''' Opens an existing archive. A path that does not exist, or a file that is not a zip, throws.
         ''' </summary>
         Public Sub Open(ByVal fileName As String)
-            If File.Exists(fileName) = False Then
-                ZipFile.Open(fileName, ZipArchiveMode.Create).Dispose()
-            End If
             ZipFile.OpenRead(fileName).Dispose()
+            m_Entries = New C1ZipEntryCollection(fileName)
+        End Sub
+
+        ''' <summary>Starts a new empty archive at a path where no file is yet.</summary>
+        Public Sub Create(ByVal fileName As String)
+            ZipFile.Open(fileName, ZipArchiveMode.Create).Dispose()
             m_Entries = New C1ZipEntryCollection(fileName)
         End Sub
 
