@@ -391,7 +391,9 @@ Public Class frmMain
         Catch
             MsgBox("無効な ZIP ファイルです", _
               MsgBoxStyle.Critical, "エラー")
-            Me.Close()
+            ' The list goes back to the folder that holds the archive.
+            strExDir = IO.Path.GetDirectoryName(strExDir)
+            SearchFiles()
             Return
         End Try
 
@@ -1375,10 +1377,11 @@ Public Class frmMain
                     ' because the new archive is filled from files on disk. Each temp copy is
                     ' deleted once it has been added.
                     tempFile = TempPath & strExSel.Item(nCount)
-                    ExtractZipFile(CType(strExSel.Item(nCount), String), _
-                     CType(TempPath & strExSel.Item(nCount), String))
-                    Zip.Entries.Add(tempFile)
-                    IO.File.Delete(tempFile)
+                    If ExtractZipFile(CType(strExSel.Item(nCount), String), _
+                     CType(TempPath & strExSel.Item(nCount), String)) = 1 Then
+                        Zip.Entries.Add(tempFile)
+                        IO.File.Delete(tempFile)
+                    End If
                 Next
             End If
         End If
