@@ -72,9 +72,8 @@ Module MainMod
     '///////////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
     Sub Main()
 
-        Dim FileName, Cmd As String
+        Dim Cmd As String
         Dim OutPath As String
-        Dim fs As StreamWriter
         Dim Result As Integer
 
         Result = 0
@@ -117,18 +116,14 @@ Module MainMod
     ' ConvertXml
     '///////////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
     Public Function ConvertXml(ByVal InputFile As String, ByVal OutputPath As String) As Integer
-        Dim retInt As Integer
-        Dim i, UnitForce, UnitLen As Integer
+        Dim UnitForce, UnitLen As Integer
         Dim fs1, fs2 As StreamWriter
         Dim xdoc As New XmlDocument
         Dim xnodelist As XmlNodeList
         Dim xelem As XmlElement
         Dim xroot As XmlElement
-        Dim xnode As XmlNode
 
         Dim OutData As String
-
-        retInt = 0
 
         ' With no resolver, external DTDs and entities are not fetched while loading.
         xdoc.XmlResolver = Nothing
@@ -196,8 +191,7 @@ Module MainMod
         fs1.Close()
         fs2.Close()
 
-        retInt = 1
-        ConvertXml = retInt
+        Return 1
 
     End Function
     '///////////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
@@ -205,13 +199,12 @@ Module MainMod
     '///////////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
     Private Sub PutNodeInfo(ByVal NodeElem As XmlElement, ByVal OutFile As StreamWriter)
 
-        Dim xnode As XmlNode
         Dim xelem As XmlElement
         ' Slots: 0 Number, 1-3 position, 4-9 bound codes, 10-15 values for code "2", 16 Group, 17
         ' Status. This gives 18 fields per line.
         Dim Value(17) As String
-        Dim Type, i, j, SubType As Integer
-        Dim OutData, InValue As String
+        Dim i, j, SubType As Integer
+        Dim OutData As String
 
 
         ' Initialize Buffer
@@ -317,7 +310,7 @@ Module MainMod
     Private Sub GetNodeLoad(ByVal NodeLoadElem As XmlElement)
 
         Dim xelem As XmlElement
-        Dim i, id, SubType As Integer
+        Dim id, SubType As Integer
 
         id = 0
         If NodeLoadElem.HasAttribute("ID") Then
@@ -358,13 +351,12 @@ Module MainMod
     '///////////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
     Private Sub PutMembInfo(ByVal MembElem As XmlElement, ByVal OutFile As StreamWriter)
 
-        Dim xnode As XmlNode
         Dim xelem As XmlElement
         ' Slots: 0 Status, 1-4 nodes, 5 CodeAngle, 6-11 end conditions, 12-17 values for condition
         ' "2", 18-21 rigid lengths, 22-29 section and material. This gives 30 fields.
         Dim Value(29) As String
-        Dim Type, i, j, SubType As Integer
-        Dim OutData, InValue As String
+        Dim i, j, SubType As Integer
+        Dim OutData As String
 
 
         ' Initialize Buffer
@@ -489,7 +481,7 @@ Module MainMod
     Private Sub GetMembLoad(ByVal MembLoadElem As XmlElement)
 
         Dim xelem As XmlElement
-        Dim i, id, SubType As Integer
+        Dim id, SubType As Integer
 
         id = 0
         If MembLoadElem.HasAttribute("ID") Then
@@ -535,25 +527,19 @@ Module MainMod
     ' ConvertKantan
     '///////////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
     Public Function ConvertKantan(ByVal InputFile As String, ByVal OutputPath As String) As Integer
-        Dim retInt As Integer
-
-        Dim p, Ver, Dum, i, j, MatCount As Integer
+        Dim Ver, Dum, i, MatCount As Integer
         Dim UserName() As String
         Dim KantanUnit() As Double
         Dim CodeOfPrice(,) As Integer
         Dim KantanDecimal As Double
         Dim FileNumberMANUAL As Integer
-        Dim fid As Integer
         Dim SumLoad, LoadSet As Integer
-        Dim Language As Integer
         Dim fs As System.IO.StreamWriter
 
 
         ReDim UserName(3)
         ReDim KantanUnit(3)
         ReDim CodeOfPrice(2, 2)
-
-        retInt = 0
 
         Try
             FileOpen(1, InputFile, OpenMode.Binary, OpenAccess.Read)
@@ -667,7 +653,7 @@ Module MainMod
     '//////////////////////////////////////////////////////////////////////////////////////////////////////////////////////////////
     Private Sub PutKantanInfo(ByVal nMatList As Integer, ByVal SumLoad As Integer, ByVal LoadSet As Integer, ByVal UserName() As String, ByVal OutFile As StreamWriter)
 
-        Dim i, j, k, MatCount, MatNum As Integer
+        Dim i, j, k, MatNum As Integer
         Dim Line, OutData As String
 
 
