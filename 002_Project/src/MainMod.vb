@@ -172,7 +172,7 @@ Module MainMod
         End If
 
         ' The header is length unit, force unit and load case count. A missing element gives 0.
-        OutData = UnitLen & "," & UnitForce & "," & nLoadCaseCount
+        OutData = UnitLen & SEPARATER & UnitForce & SEPARATER & nLoadCaseCount
         fs1.WriteLine(OutData)
 
         xroot = xdoc.DocumentElement
@@ -277,7 +277,7 @@ Module MainMod
                 Value(i) = "0"
             End If
             If i > 0 Then
-                OutData = OutData & ","
+                OutData = OutData & SEPARATER
             End If
             OutData = OutData & Trim(Value(i))
         Next
@@ -290,7 +290,7 @@ Module MainMod
             OutData = ""
             For j = 0 To 5
                 If j > 0 Then
-                    OutData = OutData & ","
+                    OutData = OutData & SEPARATER
                 End If
                 ' Magnitudes under 0.001 are written as "0". Others get two decimals, so 1.5
                 ' becomes "1.50".
@@ -451,7 +451,7 @@ Module MainMod
                 Value(i) = "0"
             End If
             If i > 0 Then
-                OutData = OutData & ","
+                OutData = OutData & SEPARATER
             End If
             OutData = OutData & Trim(Value(i))
         Next
@@ -461,9 +461,9 @@ Module MainMod
         For i = 1 To nLoadCaseCount
             OutData = ""
             ' There are ten fields per load case, in the order of the GetMembLoad indices 0-9.
-            For j = 0 To 9
+            For j = 0 To MAX_LOAD_BUF
                 If j > 0 Then
-                    OutData = OutData & ","
+                    OutData = OutData & SEPARATER
                 End If
                 If Math.Abs(LoadBuf(i, j)) < 0.001 Then
                     OutData = OutData & "0"
@@ -657,7 +657,7 @@ Module MainMod
         Dim Line, OutData As String
 
 
-        OutFile.WriteLine(SumLoad & "," & LoadSet)
+        OutFile.WriteLine(SumLoad & SEPARATER & LoadSet)
 
         ' Only the first three of the four UserName entries are written.
         For i = 0 To 2
@@ -666,23 +666,23 @@ Module MainMod
 
 
         ' Stored last indices plus one give the counts, for example 9 becomes 10.
-        OutFile.WriteLine((nNode + 1) & "," & (nMemb + 1))
+        OutFile.WriteLine((nNode + 1) & SEPARATER & (nMemb + 1))
 
 
         'Node
         For i = 0 To nNode
-            Line = Node(i).dati1(0) & "," & Node(i).dati1(1)
+            Line = Node(i).dati1(0) & SEPARATER & Node(i).dati1(1)
 
             ' Coordinates are rounded to one decimal, so 12.34 becomes "12.3".
-            OutData = Line + "," + Node(i).datf1(0).ToString("######0.0") + _
-                                 "," + Node(i).datf1(1).ToString("######0.0")
+            OutData = Line + SEPARATER + Node(i).datf1(0).ToString("######0.0") + _
+                                 SEPARATER + Node(i).datf1(1).ToString("######0.0")
             OutFile.WriteLine(OutData)
 
             For j = 0 To SumLoad - 1
                 OutData = Node(i).datf2(j, 0).ToString("######0.0")
 
                 For k = 1 To 2
-                    OutData = OutData + "," + Node(i).datf2(j, k).ToString("######0.0")
+                    OutData = OutData + SEPARATER + Node(i).datf2(j, k).ToString("######0.0")
                 Next k
 
                 OutFile.WriteLine(OutData)
@@ -702,19 +702,19 @@ Module MainMod
 
         'Member
         For i = 0 To nMemb
-            Line = Memb(i).dati2(1) & "," & Memb(i).dati2(2)
+            Line = Memb(i).dati2(1) & SEPARATER & Memb(i).dati2(2)
 
-            OutData = Line + "," + _
-                      Memb(i).dati1(2).ToString + "," + _
+            OutData = Line + SEPARATER + _
+                      Memb(i).dati1(2).ToString + SEPARATER + _
                       Memb(i).dati1(3).ToString
 
             ' The last field is datf1(4) times 1000, rounded to an integer. For example, 0.0123
             ' becomes "12".
-            OutData = OutData + "," + Memb(i).datf1(0).ToString("########0") + _
-                                "," + Memb(i).datf1(1).ToString("##0.00") + _
-                                "," + Memb(i).datf1(2).ToString("########0.0") + _
-                                "," + Memb(i).datf1(3).ToString("########0.0") + _
-                                "," + (1000 * Memb(i).datf1(4)).ToString("############0")
+            OutData = OutData + SEPARATER + Memb(i).datf1(0).ToString("########0") + _
+                                SEPARATER + Memb(i).datf1(1).ToString("##0.00") + _
+                                SEPARATER + Memb(i).datf1(2).ToString("########0.0") + _
+                                SEPARATER + Memb(i).datf1(3).ToString("########0.0") + _
+                                SEPARATER + (1000 * Memb(i).datf1(4)).ToString("############0")
 
             ' This is the 1-based index of the first material with the same name. 0 means the
             ' member has no name or no match.
@@ -727,7 +727,7 @@ Module MainMod
                     End If
                 Next
             End If
-            OutData = OutData & "," & MatNum
+            OutData = OutData & SEPARATER & MatNum
 
 
             OutFile.WriteLine(OutData)
@@ -735,15 +735,15 @@ Module MainMod
             For j = 0 To SumLoad - 1
                 ' The fields interleave as dati3(j,1), datf2(j,0), dati3(j,0), datf2(j,1), then
                 ' datf2 columns 2-8. Columns 9-13 are not written.
-                OutData = Memb(i).dati3(j, 1).ToString + "," + _
+                OutData = Memb(i).dati3(j, 1).ToString + SEPARATER + _
                 ( _
                 Memb(i).datf2(j, 0).ToString("#####0.0") + _
-                "," + Memb(i).dati3(j, 0).ToString + _
-                "," + Memb(i).datf2(j, 1).ToString("#####0.0") _
+                SEPARATER + Memb(i).dati3(j, 0).ToString + _
+                SEPARATER + Memb(i).datf2(j, 1).ToString("#####0.0") _
                 )
 
                 For k = 2 To 8
-                    OutData = OutData + "," + Memb(i).datf2(j, k).ToString("######0.0")
+                    OutData = OutData + SEPARATER + Memb(i).datf2(j, k).ToString("######0.0")
                 Next k
                 OutFile.WriteLine(OutData)
             Next j
