@@ -453,9 +453,9 @@ Public Class frmMain
             Const JP_ZIP As String = "書庫ファイル"
 
             nFile = CType(strExIndex.Item(Index), Integer)
-            If nFile < 7 Then
+            If nFile < FOLDER_INDEX Then
                 strFile = EXE_TITLE(nFile)
-            ElseIf nFile = 8 Then
+            ElseIf nFile = ZIP_INDEX Then
                 strFile = JP_ZIP
             Else
                 strFile = ""
@@ -549,17 +549,17 @@ Public Class frmMain
         ' Adding one to ImageIndex recovers the type code described in InitExList.
         nFile = ListViewEx.Items(nIndex).ImageIndex + 1
 
-        If nFile < 7 Then
+        If nFile < FOLDER_INDEX Then
             Dim strPath As String
             strPath = strExDir & PATH_CHAR & strFile _
             & "." & EXT_NAME(nFile)
             RunExe(nFile, strPath)
-        ElseIf nFile = 7 Then
+        ElseIf nFile = FOLDER_INDEX Then
             strExDir = strExDir & PATH_CHAR & strFile
             SearchFiles()
         Else
             ' ".zip" is added back because the list shows names without their extension.
-            strExDir = strExDir & PATH_CHAR & strFile & ".zip"
+            strExDir = strExDir & PATH_CHAR & strFile & "." & EXT_ZIP
             SearchZipFiles()
         End If
 
@@ -699,7 +699,7 @@ Public Class frmMain
             nIndex = ListViewEx.SelectedItems(I).Index
             nFile = ListViewEx.Items(nIndex).ImageIndex + 1
 
-            If nFile < 7 Then
+            If nFile < FOLDER_INDEX Then
                 strFile = strExDir & PATH_CHAR _
                 & ListViewEx.Items(nIndex).SubItems(1).Text _
                 & "." & EXT_NAME(nFile)
@@ -1011,7 +1011,7 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkTutrial2D.LinkClicked
 
-        Dim strExe As String = strProgramPath & "Docs\Tutrial2D.pdf"
+        Dim strExe As String = strProgramPath & DIR_DOCS & "Tutrial2D.pdf"
 
         If IO.File.Exists(strExe) = False Then
             MsgBox("ファイル Tutrial2D.pdf が見つかりません", MsgBoxStyle.Critical, "エラー")
@@ -1026,7 +1026,7 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkTutrial3D.LinkClicked
 
-        Dim strExe As String = strProgramPath & "Docs\Tutrial3D.pdf"
+        Dim strExe As String = strProgramPath & DIR_DOCS & "Tutrial3D.pdf"
 
         If IO.File.Exists(strExe) = False Then
             MsgBox("ファイル Tutrial3D.pdf が見つかりません", MsgBoxStyle.Critical, "エラー")
@@ -1041,7 +1041,7 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkTutrialBld.LinkClicked
 
-        Dim strExe As String = strProgramPath & "Docs\TutrialBld.pdf"
+        Dim strExe As String = strProgramPath & DIR_DOCS & "TutrialBld.pdf"
 
         If IO.File.Exists(strExe) = False Then
             MsgBox("ファイル TutrialBld.pdf が見つかりません", MsgBoxStyle.Critical, "エラー")
@@ -1056,7 +1056,7 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkTutrialFem.LinkClicked
 
-        Dim strExe As String = strProgramPath & "Docs\TutrialFem.pdf"
+        Dim strExe As String = strProgramPath & DIR_DOCS & "TutrialFem.pdf"
 
         If IO.File.Exists(strExe) = False Then
             MsgBox("ファイル TutrialFem.pdf が見つかりません", MsgBoxStyle.Critical, "エラー")
@@ -1364,7 +1364,7 @@ Public Class frmMain
             ' new archive.
             If QueryZip() = False Then
                 For nCount = 0 To strExSel.Count - 1
-                    tempFile = strExDir & "\" & strExSel.Item(nCount)
+                    tempFile = strExDir & PATH_CHAR & strExSel.Item(nCount)
                     Zip.Entries.Add(tempFile)
                 Next
             Else
