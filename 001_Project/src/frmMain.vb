@@ -197,13 +197,11 @@ Public Class frmMain
     Private Function GetVerInfo(ByVal nProduct As Integer) As String
 
         Dim strVerInfo As String
-        Dim strPath As String
         Dim strExe As String
 
         ' "-" matches the labels' initial text and stays when the program file is absent.
         strVerInfo = "-"
-        strPath = strProgramPath
-        strExe = strPath & EXE_NAME(nProduct)
+        strExe = strProgramPath & EXE_NAME(nProduct)
 
         If IO.File.Exists(strExe) = True Then
             Dim objFVI As FileVersionInfo
@@ -218,11 +216,8 @@ Public Class frmMain
 
     Private Sub RunExe(ByVal nProduct As Integer, ByVal strParam As String)
 
-        Dim strPath As String
         Dim strExe As String
-        Dim nID As Integer
 
-        strPath = ""
         strExe = strProgramPath & EXE_NAME(nProduct)
 
         If IO.File.Exists(strExe) = False Then
@@ -234,7 +229,6 @@ Public Class frmMain
         ' single arguments.
         strExe = """" & strExe & """"
 
-        If strPath <> "" Then strExe = strExe & " " & strPath
         If strParam <> "" Then
             strParam = """" & strParam & """"
             strExe = strExe & " " & strParam
@@ -243,7 +237,7 @@ Public Class frmMain
         ' Shell throws if the program cannot be started. The error is reported here and not passed
         ' on.
         Try
-            nID = Shell(strExe, AppWinStyle.NormalFocus)
+            Shell(strExe, AppWinStyle.NormalFocus)
         Catch
             MsgBox("プログラムの起動に失敗しました", MsgBoxStyle.Critical, "エラー")
         End Try
@@ -592,10 +586,7 @@ Public Class frmMain
             Exit Sub
         End If
 
-        Dim strFolder As String = FolderBrowserDialog1.SelectedPath
-        If Microsoft.VisualBasic.Right(strFolder, 1) = PATH_CHAR Then
-        End If
-        strExDir = strFolder
+        strExDir = FolderBrowserDialog1.SelectedPath
         SearchFiles()
 
     End Sub
@@ -915,11 +906,10 @@ Public Class frmMain
             Exit Sub
         End If
 
-        Dim strExe As Object
+        Dim strExt As String = "." & If(nFile = ZIP_INDEX, EXT_ZIP, EXT_NAME(nFile))
         Dim strPath As String
         strPath = strExDir & PATH_CHAR _
-         & ListViewEx.Items(nIndex).SubItems(1).Text _
-         & "." & If(nFile = ZIP_INDEX, EXT_ZIP, EXT_NAME(nFile))
+         & ListViewEx.Items(nIndex).SubItems(1).Text & strExt
 
         Dim InpNameDlg As New InpNameDlg
         With InpNameDlg
@@ -929,11 +919,10 @@ Public Class frmMain
             .SetData()
             If .ShowDialog() = DialogResult.OK Then
                 Dim strNewPath As String
-                Dim strNewName As Object
+                Dim strNewName As String
                 strNewName = .m_Name
-                strExe = "." & If(nFile = ZIP_INDEX, EXT_ZIP, EXT_NAME(nFile))
                 If QueryZip() = False Then
-                    strNewPath = CType(strExDir & PATH_CHAR & strNewName & strExe, String)
+                    strNewPath = strExDir & PATH_CHAR & strNewName & strExt
 
                     ' A name that has not changed skips the file move.
                     If strNewPath <> strPath Then
@@ -941,15 +930,15 @@ Public Class frmMain
                             IO.File.Move(strPath, strNewPath)
                             ' The row is updated in place, although SearchFiles below rebuilds the
                             ' whole list anyway.
-                            ListViewEx.Items(nIndex).SubItems(1).Text = CType(strNewName, String)
+                            ListViewEx.Items(nIndex).SubItems(1).Text = strNewName
                         Catch Err As Exception
                             ShowWarning("ファイル名の変更に失敗しました")
                             Exit Sub
                         End Try
                     End If
                 Else
-                    RenameZipFile(CType(ListViewEx.Items(nIndex).SubItems(1).Text & strExe, String), _
-                     CType(strNewName & strExe, String))
+                    RenameZipFile(ListViewEx.Items(nIndex).SubItems(1).Text & strExt, _
+                     strNewName & strExt)
                 End If
             End If
         End With
@@ -964,7 +953,7 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkMakeDir.LinkClicked
 
-        Dim aPath As Object
+        Dim aPath As String
         Dim Err As Exception
 
         If strExDir = "" Then
@@ -986,11 +975,11 @@ Public Class frmMain
             .SetData()
             If .ShowDialog() = DialogResult.OK Then
                 aPath = strExDir & PATH_CHAR & .m_Name
-                If IO.Directory.Exists(CType(aPath, String)) Then
+                If IO.Directory.Exists(aPath) Then
                     ShowWarning("同名のフォルダがすでに存在します")
                 Else
                     Try
-                        IO.Directory.CreateDirectory(CType(aPath, String))
+                        IO.Directory.CreateDirectory(aPath)
                     Catch Err
                         ShowWarning("フォルダの作成に失敗しました")
                     End Try
@@ -1377,8 +1366,7 @@ Public Class frmMain
                     ' because the new archive is filled from files on disk. Each temp copy is
                     ' deleted once it has been added.
                     tempFile = TempPath & strExSel.Item(nCount)
-                    If ExtractZipFile(CType(strExSel.Item(nCount), String), _
-                     CType(TempPath & strExSel.Item(nCount), String)) = 1 Then
+                    If ExtractZipFile(CType(strExSel.Item(nCount), String), tempFile) = 1 Then
                         Zip.Entries.Add(tempFile)
                         IO.File.Delete(tempFile)
                     End If
