@@ -1180,18 +1180,18 @@ Public Class frmMain
 
     End Function
 
-    Private Function CompressZipFile(ByVal aFile2 As String) As Integer
+    Private Function CompressZipFile(ByVal strFile As String) As Integer
 
         Dim Result As Integer = 1
 
-        If IO.File.Exists(aFile2) = False Then
+        If IO.File.Exists(strFile) = False Then
             MsgBox("無効なファイルです", _
                    MsgBoxStyle.Critical, "致命的エラー")
             Return 0
         End If
 
         Try
-            m_Zip.Entries.Add(aFile2)
+            m_Zip.Entries.Add(strFile)
         Catch
             ShowError()
             Result = 0
@@ -1205,17 +1205,17 @@ Public Class frmMain
     ''' The zip helpers return 1 on success and 0 on failure. They show a message on failure and
     ''' never throw.
     ''' </summary>
-    Private Function ExtractZipFile(ByVal aFile2 As String, ByVal aFile3 As String) As Integer
+    Private Function ExtractZipFile(ByVal strEntry As String, ByVal strDestFile As String) As Integer
 
         Dim Result As Integer = 1
 
         ' A name missing from the archive counts as a failure, the same as an exception.
-        If m_Zip.Entries.Contains(aFile2) = True Then
+        If m_Zip.Entries.Contains(strEntry) = True Then
             Try
-                If aFile3 = "" Then
-                    m_Zip.Entries.Extract(aFile2)
+                If strDestFile = "" Then
+                    m_Zip.Entries.Extract(strEntry)
                 Else
-                    m_Zip.Entries.Extract(aFile2, aFile3)
+                    m_Zip.Entries.Extract(strEntry, strDestFile)
                 End If
             Catch
                 ShowError()
@@ -1230,13 +1230,13 @@ Public Class frmMain
 
     End Function
 
-    Private Function DeleteZipFile(ByVal aFile2 As String) As Integer
+    Private Function DeleteZipFile(ByVal strEntry As String) As Integer
 
         Dim Result As Integer = 1
 
-        If m_Zip.Entries.Contains(aFile2) = True Then
+        If m_Zip.Entries.Contains(strEntry) = True Then
             Try
-                m_Zip.Entries.Remove(aFile2)
+                m_Zip.Entries.Remove(strEntry)
             Catch
                 ShowError()
                 Result = 0
@@ -1250,18 +1250,18 @@ Public Class frmMain
 
     End Function
 
-    Private Function MoveZipFile(ByVal aFile2 As String, ByVal aFile3 As String) As Integer
+    Private Function MoveZipFile(ByVal strEntry As String, ByVal strDestFile As String) As Integer
 
-        If aFile3 = "" Then
+        If strDestFile = "" Then
             ShowError()
             Return 0
         End If
 
         Dim Result As Integer = 1
-        If m_Zip.Entries.Contains(aFile2) = True Then
+        If m_Zip.Entries.Contains(strEntry) = True Then
             Try
-                m_Zip.Entries.Extract(aFile2, aFile3)
-                m_Zip.Entries.Remove(aFile2)
+                m_Zip.Entries.Extract(strEntry, strDestFile)
+                m_Zip.Entries.Remove(strEntry)
             Catch
                 ShowError()
                 Result = 0
@@ -1275,16 +1275,16 @@ Public Class frmMain
 
     End Function
 
-    Private Function RenameZipFile(ByVal aFile2 As String, ByVal aFile3 As String) As Integer
+    Private Function RenameZipFile(ByVal strEntry As String, ByVal strNewEntry As String) As Integer
 
-        If aFile3 = "" Then
+        If strNewEntry = "" Then
             ShowError()
             Return 0
         End If
 
         Dim Result As Integer = 1
 
-        If m_Zip.Entries.Contains(aFile2) = True Then
+        If m_Zip.Entries.Contains(strEntry) = True Then
             ' A rename is staged through the temp folder. The entry is written to a file under the
             ' new name, the old entry is removed, the file is added back, and the temp copy is
             ' deleted. If any step throws, the steps after it are skipped.
@@ -1292,11 +1292,11 @@ Public Class frmMain
             If Microsoft.VisualBasic.Right(aPath, 1) <> PATH_CHAR Then
                 aPath = aPath & PATH_CHAR
             End If
-            aPath = aPath + aFile3
+            aPath = aPath + strNewEntry
 
             Try
-                m_Zip.Entries.Extract(aFile2, aPath)
-                m_Zip.Entries.Remove(aFile2)
+                m_Zip.Entries.Extract(strEntry, aPath)
+                m_Zip.Entries.Remove(strEntry)
                 ' The entry takes its name from the added file, so the staged file's name becomes
                 ' the new entry name.
                 m_Zip.Entries.Add(aPath)
