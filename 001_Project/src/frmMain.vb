@@ -715,7 +715,6 @@ Public Class frmMain
 
             Dim aPath As String = ""
             Dim I As Integer
-            Dim Result As Integer
             Dim sh As New NativeMethods.SHFILEOPSTRUCT
 
             If QueryZip() = False Then
@@ -738,7 +737,7 @@ Public Class frmMain
                     sh.fFlags = &H40 ' FOF_ALLOWUNDO
                     sh.fAnyOperationsAborted = 0
                     sh.hNameMappings = IntPtr.Zero
-                    Result = NativeMethods.SHFileOperation(sh)
+                    NativeMethods.SHFileOperation(sh)
                 Catch Err As Exception
                     ShowWarning("ファイルの削除に失敗しました")
                     Throw
@@ -766,7 +765,6 @@ Public Class frmMain
             Dim aPath As String = ""
             Dim bPath As String = ""
             Dim I As Integer
-            Dim Result As Integer
             Dim sh As New NativeMethods.SHFILEOPSTRUCT
 
             FolderBrowserDialog1.Description = "コピー先のフォルダを指定してください"
@@ -797,7 +795,7 @@ Public Class frmMain
                         sh.fFlags = &H40 ' FOF_ALLOWUNDO
                         sh.fAnyOperationsAborted = 0
                         sh.hNameMappings = IntPtr.Zero
-                        Result = NativeMethods.SHFileOperation(sh)
+                        NativeMethods.SHFileOperation(sh)
                     Catch Err As Exception
                         ShowWarning("ファイルのコピーに失敗しました")
                         Throw
@@ -832,7 +830,6 @@ Public Class frmMain
             Dim aPath As String = ""
             Dim bPath As String = ""
             Dim I As Integer
-            Dim Result As Integer
             Dim sh As New NativeMethods.SHFILEOPSTRUCT
 
             FolderBrowserDialog1.Description = "移動先のフォルダを指定してください"
@@ -863,7 +860,7 @@ Public Class frmMain
                         sh.fFlags = &H40 ' FOF_ALLOWUNDO
                         sh.fAnyOperationsAborted = 0
                         sh.hNameMappings = IntPtr.Zero
-                        Result = NativeMethods.SHFileOperation(sh)
+                        NativeMethods.SHFileOperation(sh)
                     Catch Err As Exception
                         ShowWarning("ファイルの移動に失敗しました")
                         Throw
