@@ -290,14 +290,14 @@ Public Class frmMain
     Private Sub LinkInfo_LinkClicked(ByVal sender As System.Object, _
     ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkInfo.LinkClicked
 
-        Dim strExe As String = strProgramPath & DIR_DOCS & "About.htm"
+        Dim strDoc As String = strProgramPath & DIR_DOCS & "About.htm"
 
-        If IO.File.Exists(strExe) = False Then
+        If IO.File.Exists(strDoc) = False Then
             MsgBox("ファイル About.htm が見つかりません", MsgBoxStyle.Critical, "エラー")
             Exit Sub
         End If
 
-        Diagnostics.Process.Start(strExe)
+        Diagnostics.Process.Start(strDoc)
 
     End Sub
 
@@ -997,14 +997,14 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkTutrial2D.LinkClicked
 
-        Dim strExe As String = strProgramPath & DIR_DOCS & "Tutrial2D.pdf"
+        Dim strDoc As String = strProgramPath & DIR_DOCS & "Tutrial2D.pdf"
 
-        If IO.File.Exists(strExe) = False Then
+        If IO.File.Exists(strDoc) = False Then
             MsgBox("ファイル Tutrial2D.pdf が見つかりません", MsgBoxStyle.Critical, "エラー")
             Exit Sub
         End If
 
-        Diagnostics.Process.Start(strExe)
+        Diagnostics.Process.Start(strDoc)
 
     End Sub
 
@@ -1012,14 +1012,14 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkTutrial3D.LinkClicked
 
-        Dim strExe As String = strProgramPath & DIR_DOCS & "Tutrial3D.pdf"
+        Dim strDoc As String = strProgramPath & DIR_DOCS & "Tutrial3D.pdf"
 
-        If IO.File.Exists(strExe) = False Then
+        If IO.File.Exists(strDoc) = False Then
             MsgBox("ファイル Tutrial3D.pdf が見つかりません", MsgBoxStyle.Critical, "エラー")
             Exit Sub
         End If
 
-        Diagnostics.Process.Start(strExe)
+        Diagnostics.Process.Start(strDoc)
 
     End Sub
 
@@ -1027,14 +1027,14 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkTutrialBld.LinkClicked
 
-        Dim strExe As String = strProgramPath & DIR_DOCS & "TutrialBld.pdf"
+        Dim strDoc As String = strProgramPath & DIR_DOCS & "TutrialBld.pdf"
 
-        If IO.File.Exists(strExe) = False Then
+        If IO.File.Exists(strDoc) = False Then
             MsgBox("ファイル TutrialBld.pdf が見つかりません", MsgBoxStyle.Critical, "エラー")
             Exit Sub
         End If
 
-        Diagnostics.Process.Start(strExe)
+        Diagnostics.Process.Start(strDoc)
 
     End Sub
 
@@ -1042,14 +1042,14 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkTutrialFem.LinkClicked
 
-        Dim strExe As String = strProgramPath & DIR_DOCS & "TutrialFem.pdf"
+        Dim strDoc As String = strProgramPath & DIR_DOCS & "TutrialFem.pdf"
 
-        If IO.File.Exists(strExe) = False Then
+        If IO.File.Exists(strDoc) = False Then
             MsgBox("ファイル TutrialFem.pdf が見つかりません", MsgBoxStyle.Critical, "エラー")
             Exit Sub
         End If
 
-        Diagnostics.Process.Start(strExe)
+        Diagnostics.Process.Start(strDoc)
 
     End Sub
 
@@ -1076,14 +1076,14 @@ Public Class frmMain
      ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
      Handles LinkHistory.LinkClicked
 
-        Dim strExe As String = strProgramPath & DIR_DOCS & "history.htm"
+        Dim strDoc As String = strProgramPath & DIR_DOCS & "history.htm"
 
-        If IO.File.Exists(strExe) = False Then
+        If IO.File.Exists(strDoc) = False Then
             MsgBox("ファイル History.htm が見つかりません", MsgBoxStyle.Critical, "エラー")
             Exit Sub
         End If
 
-        Diagnostics.Process.Start(strExe)
+        Diagnostics.Process.Start(strDoc)
 
     End Sub
 
