@@ -18,9 +18,10 @@ set +e
 export MONO_IOMAP=all LD_LIBRARY_PATH="$PWD/$LAUNCHER${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
 export XUNIT="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 ALL_TESTS="001_Project/tests/bin/Debug/net48/LauncherTests.dll 002_Project/tests/bin/Debug/net48/ConverterTests.dll"
-# One virtual display for all of them. The tests rewrite the launcher's and the converter's
-# registry keys: they get a home of their own.
-HOME="$(mktemp -d)" xvfb-run -a bash -c \
+# One virtual display for all of them. It must not reset when its last client leaves: a converter
+# started during a reset cannot open the display. The tests rewrite the launcher's and the
+# converter's registry keys: they get a home of their own.
+HOME="$(mktemp -d)" xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" bash -c \
     'for TESTS in "$@"; do rm -f "$TESTS.xml"; mono "$XUNIT" "$TESTS" -noappdomain -xml "$TESTS.xml"; done' -- $ALL_TESTS
 
 PASSED=0
